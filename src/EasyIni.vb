@@ -13,11 +13,10 @@ Public Class EasyIni
 
     '取得欄位(字串)
     Public Function EasyGetStr(ByVal iKeyName As String) As String
-        Dim i As Integer
         Dim strDefault As String = "#ERROR#"
         Dim strstTemp As String = Space(256)
 
-        i = getIniStr(Me.C_strAppName, iKeyName, strDefault, strstTemp, 255, Me.C_strFileName) '執行
+        getIniStr(Me.C_strAppName, iKeyName, strDefault, strstTemp, 255, Me.C_strFileName) '執行
         ' Values longer than the buffer are cut: the API copies at most 254 characters plus a
         ' terminating null into the 256-character buffer.
         Return strstTemp.Substring(0, strstTemp.IndexOf(Chr(0))) '截到結尾的空字元, 返回一个字符串
