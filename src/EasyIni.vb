@@ -14,12 +14,12 @@ Public Class EasyIni
     '取得欄位(字串)
     Public Function EasyGetStr(ByVal iKeyName As String) As String
         Dim strDefault As String = "#ERROR#"
-        Dim strstTemp As String = Space(256)
+        Dim strBuffer As String = Space(256)
 
-        getIniStr(Me.C_strAppName, iKeyName, strDefault, strstTemp, 255, Me.C_strFileName) '執行
+        getIniStr(Me.C_strAppName, iKeyName, strDefault, strBuffer, 255, Me.C_strFileName) '執行
         ' Values longer than the buffer are cut: the API copies at most 254 characters plus a
         ' terminating null into the 256-character buffer.
-        Return strstTemp.Substring(0, strstTemp.IndexOf(Chr(0))) '截到結尾的空字元, 返回一个字符串
+        Return strBuffer.Substring(0, strBuffer.IndexOf(Chr(0))) '截到結尾的空字元, 返回一个字符串
     End Function
 
     '取得欄位(int整數)
