@@ -26,10 +26,8 @@ Public Class EasyIni
     Public Function EasyGetVal(ByVal iKeyName As String) As Integer
         ' A stored value of -999 cannot be told apart from a missing key.
         Dim intDefault As Integer = -999
-        Dim intstTemp As Integer
 
-        intstTemp = GetIniInt(Me.C_strAppName, iKeyName, intDefault, Me.C_strFileName) '執行
-        Return intstTemp
+        Return GetIniInt(Me.C_strAppName, iKeyName, intDefault, Me.C_strFileName) '執行
     End Function
 
     '寫入(字串)
